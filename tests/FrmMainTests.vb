@@ -69,4 +69,16 @@ Public Class FrmMainTests
         Assert.Equal("1", Setting("Start With Windows"))
     End Sub
 
+    <Fact>
+    Public Sub AboutOpensFrmAboutWithTheVersionAndOkClosesIt()
+        Launch(1000, 500)
+        Form.cmdAbout.PerformClick()
+        Dim About = Application.OpenForms.OfType(Of frmAbout).Single()
+        Assert.Equal("Version " & My.Application.Info.Version.ToString, About.lblVersion.Text)
+        About.cmdOK.PerformClick()
+        Assert.True(About.IsDisposed)
+        Form.cmdAbout.PerformClick()
+        Assert.True(Application.OpenForms.OfType(Of frmAbout).Single().Visible)
+    End Sub
+
 End Class
