@@ -169,7 +169,8 @@ Public Class frmMain
                 UsedRAM.ForeColor = System.Drawing.Color.Red
         End Select
 
-        'Choosing Tray Icon...
+        'Choosing Tray Icon... The icon it replaces is disposed below, as each tick loads a new one.
+        Dim OldIcon As System.Drawing.Icon = NotifyIcon1.Icon
         Select Case Percent
             Case Is >= 90
                 Dim NI As New System.Drawing.Icon(System.AppDomain.CurrentDomain.BaseDirectory & "ram90.ico")
@@ -202,6 +203,7 @@ Public Class frmMain
                 Dim NI As New System.Drawing.Icon(System.AppDomain.CurrentDomain.BaseDirectory & "ram0.ico")
                 NotifyIcon1.Icon = NI
         End Select
+        If OldIcon IsNot Nothing Then OldIcon.Dispose()
 
         NotifyIcon1.Text = "RAM Monitor - Available Memory: " & "" & FreeRAM & " MB" & " (" & Percent & "%)"
     End Sub
@@ -239,10 +241,9 @@ Public Class frmMain
         Else
             'Remove...
             Try
-                ' DeleteValue throws if the value is absent. The SaveSetting below is then skipped
-                ' too, because it sits inside the same Try.
+                ' A value already removed outside the program is no error, so the setting is still saved.
                 RegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
-                RegKey.DeleteValue("RAM Monitor")
+                RegKey.DeleteValue("RAM Monitor", False)
                 RegKey.Close()
                 SaveSetting(My.Application.Info.ProductName, "Options", "Start With Windows", chkAutoStart.CheckState)
             Catch ex As Exception

@@ -159,10 +159,10 @@ Public Class FrmMainTests
         Click(Main.chkAutoStart)
         Assert.Equal(Application.ExecutablePath, RunValue())
         Assert.Equal("1", Setting("Start With Windows"))
-        ' With the value already gone, DeleteValue throws and the setting is left as it was.
+        ' With the value already gone, the unchecked state is still saved.
         Registry.CurrentUser.OpenSubKey(RunKey, True).DeleteValue("RAM Monitor")
         Click(Main.chkAutoStart)
-        Assert.Equal("1", Setting("Start With Windows"))
+        Assert.Equal("0", Setting("Start With Windows"))
     End Sub
 
     <Fact>
