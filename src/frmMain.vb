@@ -140,7 +140,7 @@ Public Class frmMain
             End Select
         End If
 
-        NotifyIcon1.Text = "RAM Monitor - Available Memory: " & "" & FreeRAM & " MB" & " (" & Percent & "%)"
+        NotifyIcon1.Text = "RAM Monitor - Available Memory: " & FreeRAM & " MB" & " (" & Percent & "%)"
     End Sub
 
     ''' <summary>
@@ -205,7 +205,7 @@ Public Class frmMain
         End Select
         If OldIcon IsNot Nothing Then OldIcon.Dispose()
 
-        NotifyIcon1.Text = "RAM Monitor - Available Memory: " & "" & FreeRAM & " MB" & " (" & Percent & "%)"
+        NotifyIcon1.Text = "RAM Monitor - Available Memory: " & FreeRAM & " MB" & " (" & Percent & "%)"
     End Sub
 
     Private Sub frmMain_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
